@@ -566,7 +566,7 @@ ends:
         pTB.Enabled = False : rCB.Enabled = False : drgC = True
         Dim gInfo As String
         Dim lifI As Short
-        Dim drG As New XmlTextReader(pathD)
+        Dim drG As New XmlTextReader(File.OpenRead(pathD))
         ' No external resources are resolved while the list file is read.
         drG.XmlResolver = Nothing
         drG.ReadToFollowing("foD")
