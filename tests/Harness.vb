@@ -15,15 +15,19 @@ Public MustInherit Class Harness
     Protected ReadOnly Music As String = Drive & "plcTest"
     Protected ReadOnly Cfg As String = Application.StartupPath & "\plcCfg.xml"
     Protected F As PlaylistCollator.Form1
-    ''' <summary>The caption of the last dialog that Answer closed.</summary>
+    ''' <summary>The caption of the last modal dialog.</summary>
     Protected Dialog As String
+    Private ReadOnly Answers As New Queue(Of Action(Of Form))
+    Private ReadOnly Guard As New Timer With {.Interval = 50}
 
     Protected Sub New()
         Dispose()
         Directory.CreateDirectory(Music)
+        AddHandler Guard.Tick, AddressOf AnswerDialog
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Guard.Stop()
         If F IsNot Nothing Then F.Close() : F.Dispose()
         For Each p In Directory.GetFileSystemEntries(Path.GetDirectoryName(Application.StartupPath))
             If p.StartsWith(Drive) OrElse p.StartsWith(Application.StartupPath & "\") Then
@@ -34,6 +38,7 @@ Public MustInherit Class Harness
 
     ''' <summary>Opens Form1 as the program starts it and waits for a worker that its Load began.</summary>
     Protected Sub Start()
+        Guard.Start()
         F = New PlaylistCollator.Form1
         F.Show()
         Idle()
@@ -62,20 +67,29 @@ Public MustInherit Class Harness
     End Sub
 
     ''' <summary>
-    ''' Answers the next modal dialog: act sees it first, then its accept button (OK, Yes, Save)
-    ''' is pressed, or with accept False the dialog is closed.
+    ''' Queues the answer to the next modal dialog: act sees it first, then its accept button (OK,
+    ''' Yes, Save) is pressed, or with accept False the dialog is closed.
     ''' </summary>
     Protected Sub Answer(Optional ByVal accept As Boolean = True, Optional ByVal act As Action(Of Form) = Nothing)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim d As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal)
-                               If d Is Nothing Then Return
-                               t.Dispose()
-                               Dialog = d.Text
-                               If act IsNot Nothing Then act(d)
-                               If accept Then CType(d.AcceptButton, IButtonControl).PerformClick() Else d.Close()
-                           End Sub
-        t.Start()
+        Answers.Enqueue(Sub(d)
+                            If act IsNot Nothing Then act(d)
+                            If accept Then CType(d.AcceptButton, IButtonControl).PerformClick() Else d.Close()
+                        End Sub)
+    End Sub
+
+    ''' <summary>Answers each modal dialog that opens; one that no test expects is closed, so none waits.</summary>
+    Private Sub AnswerDialog(ByVal sender As Object, ByVal e As EventArgs)
+        Dim d As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+        If d Is Nothing Then Return
+        Dialog = d.Text
+        If Answers.Count = 0 Then d.Close() : Return
+        ' The answer runs after this tick, so that the guard also answers a dialog that it opens.
+        Dim answer = Answers.Dequeue()
+        Guard.Stop()
+        d.BeginInvoke(Sub()
+                          Guard.Start()
+                          answer(d)
+                      End Sub)
     End Sub
 
     Protected Function Names() As String()
