@@ -13,6 +13,7 @@ Imports System.Xml
 Public Class Form1
     Dim mDrv As String     '定义字符串变量用于储存盘符
     Dim drgC As Boolean    '声明执行模式标志(真为忙碌,假为闲)
+    Dim stopC As Boolean   '停止标志(真为停止整理)
     ''' <summary>
     ''' pathC holds the FileDrop string array; pathD is the list file oLC reads.
     ''' </summary>
@@ -135,23 +136,27 @@ Public Class Form1
                 tSmSG.Text = "正在添加第" & ListView1.Items.Count & "个文件。"
             End If
         ElseIf Directory.Exists(Dir) Then  '如果是文件夹
-            Dim myDir As String
-            Dim allFile() As String = Directory.GetFiles(Dir)   '搜索文件
-            ' A folder's own files are added before its subfolders are searched.
-            For Each myDir In allFile
-                If (extCase(myDir)) Then
-                    Dim x As Short  '索引变量
-                    Dim fi As New FileInfo(myDir) '嘉德文件传值
-                    x = ListView1.Items.Count   '起始索引x为ListView1元素数目
-                    ListView1.Items.Add(fi.Name)   '文件添加到表
-                    Call mTag(myDir, x, runDate.tC)   'mp3Tag
-                    tSmSG.Text = "正在添加第" & ListView1.Items.Count & "个文件。"
-                End If
-            Next
-            Dim allDir() As String = Directory.GetDirectories(Dir)  '搜索子文件夹
-            For Each myDir In allDir
-                Call SearchDirectory(myDir) '迭代调用
-            Next myDir
+            Try
+                Dim myDir As String
+                Dim allFile() As String = Directory.GetFiles(Dir)   '搜索文件
+                ' A folder's own files are added before its subfolders are searched.
+                For Each myDir In allFile
+                    If (extCase(myDir)) Then
+                        Dim x As Short  '索引变量
+                        Dim fi As New FileInfo(myDir) '嘉德文件传值
+                        x = ListView1.Items.Count   '起始索引x为ListView1元素数目
+                        ListView1.Items.Add(fi.Name)   '文件添加到表
+                        Call mTag(myDir, x, runDate.tC)   'mp3Tag
+                        tSmSG.Text = "正在添加第" & ListView1.Items.Count & "个文件。"
+                    End If
+                Next
+                Dim allDir() As String = Directory.GetDirectories(Dir)  '搜索子文件夹
+                For Each myDir In allDir
+                    Call SearchDirectory(myDir) '迭代调用
+                Next myDir
+            Catch ex As UnauthorizedAccessException
+                ' A folder the user may not read, such as a protected system folder, is skipped.
+            End Try
         End If
     End Sub
     Private Sub fdMode(ByVal Dir As String) '文件夹模式
@@ -386,30 +391,38 @@ ends:
         If Directory.Exists(tempD) = False Then
             Directory.CreateDirectory(tempD)
         End If   '创建临时文件夹
-        If runDate.foD = False Then
-            For lifI = 0 To ListView1.Items.Count - 1
-                ' The temp name is only the file name. Each item is back in place before the next
-                ' one moves out, so same-named items from different folders never meet in _TEMP.
-                fiT = tempD & ListView1.Items(lifI).Text
-                File.Move(ListView1.Items(lifI).SubItems(8).Text, fiT)  '移至临时文件夹
-                tSmSG.Text = "正在移动第" & lifI & "个项目。"
-                File.Move(fiT, ListView1.Items(lifI).SubItems(8).Text)  '移回源文件
-                tSmSG.Text = "正在还原第" & lifI & "个项目。"
-            Next
-        Else
-            For lifI = 0 To ListView1.Items.Count - 1
-                fiT = tempD & ListView1.Items(lifI).Text
-                Directory.Move(ListView1.Items(lifI).SubItems(8).Text, fiT)  '移至临时文件夹
-                tSmSG.Text = "正在移动第" & lifI & "个项目。"
-                Directory.Move(fiT, ListView1.Items(lifI).SubItems(8).Text)  '移回源文件
-                tSmSG.Text = "正在还原第" & lifI & "个项目。"
-            Next
-        End If
-        ' This delete is non-recursive. _TEMP is empty here because every item was moved back.
-        Directory.Delete(tempD) '删除临时文件夹
-        ' After the For loop lifI equals the item count: 3 items leave lifI = 3. The progress
-        ' messages above count from 0.
-        tSmSG.Text = "任务完成，共整理了" & lifI & "个项目。"
+        Try
+            If runDate.foD = False Then
+                For lifI = 0 To ListView1.Items.Count - 1
+                    If stopC Then Exit For  '停止
+                    ' The temp name is only the file name. Each item is back in place before the next
+                    ' one moves out, so same-named items from different folders never meet in _TEMP.
+                    fiT = tempD & ListView1.Items(lifI).Text
+                    File.Move(ListView1.Items(lifI).SubItems(8).Text, fiT)  '移至临时文件夹
+                    tSmSG.Text = "正在移动第" & lifI & "个项目。"
+                    File.Move(fiT, ListView1.Items(lifI).SubItems(8).Text)  '移回源文件
+                    tSmSG.Text = "正在还原第" & lifI & "个项目。"
+                Next
+            Else
+                For lifI = 0 To ListView1.Items.Count - 1
+                    If stopC Then Exit For  '停止
+                    fiT = tempD & ListView1.Items(lifI).Text
+                    Directory.Move(ListView1.Items(lifI).SubItems(8).Text, fiT)  '移至临时文件夹
+                    tSmSG.Text = "正在移动第" & lifI & "个项目。"
+                    Directory.Move(fiT, ListView1.Items(lifI).SubItems(8).Text)  '移回源文件
+                    tSmSG.Text = "正在还原第" & lifI & "个项目。"
+                Next
+            End If
+            ' This delete is non-recursive. _TEMP is empty here because every item was moved back.
+            Directory.Delete(tempD) '删除临时文件夹
+            ' After the For loop lifI equals the item count: 3 items leave lifI = 3. The progress
+            ' messages above count from 0.
+            tSmSG.Text = "任务完成，共整理了" & lifI & "个项目。"
+        Catch ex As Exception
+            ' A move that fails (a missing or locked item, or one of the same name left in _TEMP)
+            ' ends the pass. The items before it are back in place.
+            tSmSG.Text = "整理出错，已整理了" & lifI & "个项目：" & ex.Message
+        End Try
         Call lckCommand()
         tbPro.Enabled = True
         rCB.Enabled = True
@@ -432,6 +445,7 @@ ends:
         ooList.Enabled = False
         ' Only tbStop stays active while the pass runs.
         tbStop.Enabled = True
+        stopC = False
         dK = New Threading.Thread(AddressOf mMusic)
         dK.Start()
     End Sub
@@ -440,8 +454,11 @@ ends:
 
 #Region "窗体加载与关闭"
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing '窗体关闭
-        ' Closing the window while busy aborts the worker.
-        If drgC = True Then dK.Abort()
+        ' Closing the window while busy aborts an add. A running pass is asked to stop instead, so
+        ' it ends once the item it is moving is back in place.
+        If drgC = True Then
+            If tbStop.Enabled Then stopC = True Else dK.Abort()
+        End If
     End Sub
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load  '窗体加载事件
         ' Workers update controls directly, so the cross-thread check is turned off.
@@ -508,7 +525,8 @@ ends:
         MsgBox("暂不支持此项功能。", MsgBoxStyle.OkOnly, "很遗憾...")
     End Sub
     Private Sub tbStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbStop.Click
-        dK.Abort()
+        ' The pass stops before its next item, so no item is left in _TEMP.
+        stopC = True
     End Sub
     Private Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         If (e.KeyCode = Keys.Delete) Then
@@ -605,6 +623,7 @@ ends:
         If ListView1.Items.Count > 0 Then
             If MsgBox("文件列表不为空，是否打开新的列表", MsgBoxStyle.YesNo, "打开列表") = MsgBoxResult.Yes Then
                 ListView1.Items.Clear()
+                Call lckCommand()
             Else
                 Exit Sub
             End If

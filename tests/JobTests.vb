@@ -23,8 +23,16 @@ Public Class JobTests
         Dim deep = Mp3("a/sub/deep.mp3")
         Dim top = Mp3("a/top.mp3")
         File.WriteAllText(Music & "/a/notes.txt", "")
+        Directory.CreateDirectory(Music & "/a/locked")
+        Mono.Unix.Native.Syscall.chmod(Music & "/a/locked", 0)
         Start()
-        Drop(Music & "/a")
+        ' Root reads every folder, so the drop runs as nobody and the locked folder is skipped.
+        Mono.Unix.Native.Syscall.seteuid(65534)
+        Try
+            Drop(Music & "/a")
+        Finally
+            Mono.Unix.Native.Syscall.seteuid(0)
+        End Try
         Assert.Equal({"top.mp3", "deep.mp3"}, Names())
         Assert.Equal(deep, F.ListView1.Items(1).SubItems(8).Text)
         Assert.Equal("添加完成，共添加了2个项目", F.tSmSG.Text)
@@ -187,6 +195,11 @@ Public Class JobTests
         Dim times = files.Select(AddressOf Changed).ToArray()
         Assert.True(times(0) < times(1) AndAlso times(1) < times(2), "moved out of list order")
         Assert.False(Directory.Exists(Application.StartupPath & "\_TEMP\"))
+        File.Delete(files(1))
+        Run("tbrCr_Click")
+        Idle()
+        Assert.StartsWith("整理出错，已整理了1个项目：", F.tSmSG.Text)
+        Assert.True(F.tbRun.Enabled)
     End Sub
 
     <Fact>
@@ -197,6 +210,9 @@ Public Class JobTests
         Run("tbStop_Click")
         Idle()
         Assert.NotEqual("任务完成，共整理了300个项目。", F.tSmSG.Text)
+        Assert.True(F.tbRun.Enabled)
+        Assert.Equal(300, Directory.GetFiles(Music).Length)
+        Assert.False(Directory.Exists(Application.StartupPath & "\_TEMP\"))
     End Sub
 
     <Fact>
@@ -248,5 +264,7 @@ Public Class JobTests
         F.Close()
         Idle()
         Assert.NotEqual("任务完成，共整理了300个项目。", F.tSmSG.Text)
+        Assert.Equal(300, Directory.GetFiles(Music).Length)
+        Assert.False(Directory.Exists(Application.StartupPath & "\_TEMP\"))
     End Sub
 End Class
