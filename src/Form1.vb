@@ -95,7 +95,7 @@ Public Class Form1
         For Each gInfo In pathC
             ' Paths off the program's drive are skipped without a message.
             If dC(gInfo) <> "" Then
-                If runDate.foD = False Then '文件
+                If runData.foD = False Then '文件
                     Call SearchDirectory(gInfo)  '搜索文件
                 Else '文件夹
                     Call fdMode(gInfo)  '搜索文件夹
@@ -132,7 +132,7 @@ Public Class Form1
                 ' than 32767.
                 x = ListView1.Items.Count   '起始索引x为ListView1元素数目
                 ListView1.Items.Add(fi.Name)   '文件添加到表
-                Call mTag(Dir, x, runDate.tC)   'mp3Tag
+                Call mTag(Dir, x, runData.tC)   'mp3Tag
                 tSmSG.Text = "正在添加第" & ListView1.Items.Count & "个文件。"
             End If
         ElseIf Directory.Exists(Dir) Then  '如果是文件夹
@@ -146,7 +146,7 @@ Public Class Form1
                         Dim fi As New FileInfo(myDir) '嘉德文件传值
                         x = ListView1.Items.Count   '起始索引x为ListView1元素数目
                         ListView1.Items.Add(fi.Name)   '文件添加到表
-                        Call mTag(myDir, x, runDate.tC)   'mp3Tag
+                        Call mTag(myDir, x, runData.tC)   'mp3Tag
                         tSmSG.Text = "正在添加第" & ListView1.Items.Count & "个文件。"
                     End If
                 Next
@@ -293,7 +293,7 @@ ends:
     End Sub
     Private Sub delCommand()  '删除项目
         Dim lItem As ListViewItem   '项目传值变量
-        If runDate.delR = False Then
+        If runData.delR = False Then
             For Each lItem In ListView1.SelectedItems   '直接删除项目
                 ListView1.Items.Remove(lItem)
             Next lItem
@@ -309,7 +309,7 @@ ends:
         tSmSG.Text = "列表项目数：" & ListView1.Items.Count
     End Sub
     Private Sub lstClear()    '清空项目
-        If runDate.clrR = False Then    '直接清空
+        If runData.clrR = False Then    '直接清空
             ListView1.Items.Clear()
             Call lckCommand()
         ElseIf MsgBox("是否清空列表？", MsgBoxStyle.YesNo, "清空提示") = MsgBoxResult.Yes Then
@@ -326,23 +326,23 @@ ends:
         Dim ext() As String, lifI As Byte
         Dim fi As FileInfo
         Dim dii As DirectoryInfo
-        If runDate.foD = False Then
+        If runData.foD = False Then
             fi = New FileInfo(fileN)  '文件模式
             ' With fM False, only names matching an fT pattern are kept. With fM True and fFM set,
             ' names matching an fF pattern are dropped. Otherwise everything passes. Patterns are
             ' split on ";" and use Like wildcards.
-            If runDate.fM = False Then '过滤模式
+            If runData.fM = False Then '过滤模式
                 extCase = False
-                ext = Split(runDate.fT, ";")
+                ext = Split(runData.fT, ";")
                 ' lifI is a Byte, which allows at most 256 patterns.
                 For lifI = 0 To UBound(ext)
                     If fi.Name Like ext(lifI) Then
                         extCase = True  '过滤模式中包含
                     End If
                 Next
-            ElseIf runDate.fFM Then '非过滤
+            ElseIf runData.fFM Then '非过滤
                 extCase = True
-                ext = Split(runDate.fF, ";")
+                ext = Split(runData.fF, ";")
                 For lifI = 0 To UBound(ext)
                     If fi.Name Like ext(lifI) Then
                         extCase = False '过滤模式中包含
@@ -351,10 +351,10 @@ ends:
             Else    '无过滤不限制
                 extCase = True
             End If
-        ElseIf runDate.fDM Then
+        ElseIf runData.fDM Then
             extCase = True  '文件夹过滤模式
             dii = New DirectoryInfo(fileN)
-            ext = Split(runDate.fD, "|")
+            ext = Split(runData.fD, "|")
             For lifI = 0 To UBound(ext)
                 If dii.Name = ext(lifI) Then
                     extCase = False  '文件夹过滤
@@ -392,7 +392,7 @@ ends:
             Directory.CreateDirectory(tempD)
         End If   '创建临时文件夹
         Try
-            If runDate.foD = False Then
+            If runData.foD = False Then
                 For lifI = 0 To ListView1.Items.Count - 1
                     If stopC Then Exit For  '停止
                     ' The temp name is only the file name. Each item is back in place before the next
@@ -481,16 +481,16 @@ ends:
             Mode.tC = 0
             Call createXML(Mode)
         End If
-        runDate = GetXML()
+        runData = GetXML()
         Dim drV() As String
         ' "D:\Tools\App" gives mDrv = "D:\". Saved lists and their entries are relative to this
         ' drive.
         drV = Split(Application.StartupPath, ":\") : mDrv = drV(0) & ":\"   '尝试获取盘符
-        If runDate.aM = True Then
+        If runData.aM = True Then
             ' aP is the drive-relative path of the last saved list. That list is reopened at start
             ' when aM is set and the file exists.
-            pathD = mDrv & runDate.aP
-            If runDate.aP <> "" Then
+            pathD = mDrv & runData.aP
+            If runData.aP <> "" Then
                 If Not File.Exists(pathD) = True Then   '打开列表
                 Else
                     dK = New Threading.Thread(AddressOf oLC)
@@ -558,9 +558,9 @@ ends:
                     GY.WriteRaw("<?xml version=""1.0"" encoding=""utf-8"" ?>")
                     GY.WriteStartElement("plcList")
                     GY.WriteStartElement("Mode")
-                    GY.WriteElementString("foD", runDate.foD)
-                    GY.WriteElementString("fM", runDate.fM)
-                    GY.WriteElementString("fT", runDate.fT)
+                    GY.WriteElementString("foD", runData.foD)
+                    GY.WriteElementString("fM", runData.fM)
+                    GY.WriteElementString("fT", runData.fT)
                     ' itemNUM is the last index, count - 1. oLC loops from 0 to itemNUM inclusive.
                     GY.WriteElementString("itemNUM", ListView1.Items.Count - 1)
                     GY.WriteEndElement()
@@ -574,8 +574,8 @@ ends:
                     GY.WriteFullEndElement()
                     GY.Close()
                     ' The saved list becomes the one auto-opened at the next start.
-                    runDate.aP = dC(SaveFileDialog1.FileName)
-                    Call createXML(runDate)
+                    runData.aP = dC(SaveFileDialog1.FileName)
+                    Call createXML(runData)
                 End If
             End If
         End If
@@ -588,13 +588,13 @@ ends:
         ' No external resources are resolved while the list file is read.
         drG.XmlResolver = Nothing
         drG.ReadToFollowing("foD")
-        ' Loading a list replaces foD, fM and fT in runDate, so items are filtered as they were
+        ' Loading a list replaces foD, fM and fT in runData, so items are filtered as they were
         ' when saved. A later saveList also writes these values to the config.
-        runDate.foD = CBool(drG.ReadString)
+        runData.foD = CBool(drG.ReadString)
         drG.ReadToFollowing("fM")
-        runDate.fM = CBool(drG.ReadString)
+        runData.fM = CBool(drG.ReadString)
         drG.ReadToFollowing("fT")
-        runDate.fT = drG.ReadString
+        runData.fT = drG.ReadString
         drG.ReadToFollowing("itemNUM")
         Dim itemNUM As Short : itemNUM = CShort(drG.ReadString)
         For lifI = 0 To itemNUM
@@ -606,7 +606,7 @@ ends:
                 ' The entry is re-prefixed with the current program drive. It then goes through
                 ' extCase again, so the filters and the duplicate check still apply.
                 gInfo = mDrv & gInfo
-                If runDate.foD = False Then
+                If runData.foD = False Then
                     Call SearchDirectory(gInfo)  '搜索文件
                 Else
                     Call fdMode(gInfo)  '搜索文件夹

@@ -1,35 +1,35 @@
 ''' <summary>
-''' Settings dialog. It shows runDate each time it opens; OK keeps the changes in runDate and
+''' Settings dialog. It shows runData each time it opens; OK keeps the changes in runData and
 ''' plcCfg.xml, Cancel drops them. GroupBox3, 6 and 7 hold the settings that change what the list
 ''' holds; Form1.lckCommand locks them while the list has items.
 ''' </summary>
 Public Class Form2
     Private Sub Form2_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged  '显示当前设置
         If Me.Visible = False Then Exit Sub
-        cDelR.Checked = runDate.delR
-        cClrR.Checked = runDate.clrR
-        cAM.Checked = runDate.aM
-        cFoD.Checked = runDate.foD
-        cTC.SelectedIndex = runDate.tC
-        tFT.Text = runDate.fT
-        cFM.Checked = runDate.fM
-        cFFM.Checked = runDate.fFM
-        tFF.Text = runDate.fF
-        cFDM.Checked = runDate.fDM
-        tFD.Text = runDate.fD
+        cDelR.Checked = runData.delR
+        cClrR.Checked = runData.clrR
+        cAM.Checked = runData.aM
+        cFoD.Checked = runData.foD
+        cTC.SelectedIndex = runData.tC
+        tFT.Text = runData.fT
+        cFM.Checked = runData.fM
+        cFFM.Checked = runData.fFM
+        tFF.Text = runData.fF
+        cFDM.Checked = runData.fDM
+        tFD.Text = runData.fD
     End Sub
     Private Sub bOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bOK.Click  '保存设置
-        runDate.delR = cDelR.Checked
-        runDate.clrR = cClrR.Checked
-        runDate.aM = cAM.Checked
-        runDate.foD = cFoD.Checked
-        runDate.tC = cTC.SelectedIndex
-        runDate.fT = tFT.Text
-        runDate.fM = cFM.Checked
-        runDate.fFM = cFFM.Checked
-        runDate.fF = tFF.Text
-        runDate.fDM = cFDM.Checked
-        runDate.fD = tFD.Text
-        Call createXML(runDate)
+        runData.delR = cDelR.Checked
+        runData.clrR = cClrR.Checked
+        runData.aM = cAM.Checked
+        runData.foD = cFoD.Checked
+        runData.tC = cTC.SelectedIndex
+        runData.fT = tFT.Text
+        runData.fM = cFM.Checked
+        runData.fFM = cFFM.Checked
+        runData.fF = tFF.Text
+        runData.fDM = cFDM.Checked
+        runData.fD = tFD.Text
+        Call createXML(runData)
     End Sub
 End Class

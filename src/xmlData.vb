@@ -1,5 +1,5 @@
 ''' <summary>
-''' The settings. runDate is the one set the whole program reads and changes; createXML and
+''' The settings. runData is the one set the whole program reads and changes; createXML and
 ''' GetXML keep it in plcCfg.xml beside the program.
 ''' </summary>
 Public Structure xmlData
@@ -18,7 +18,7 @@ Public Structure xmlData
 End Structure
 
 Public Module xmlConfig
-    Public runDate As xmlData
+    Public runData As xmlData
 
     Public Sub createXML(ByVal Mode As xmlData)    '写入配置文件
         Dim GY As New XmlTextWriter(Application.StartupPath & "\plcCfg.xml", System.Text.Encoding.GetEncoding("utf-8"))

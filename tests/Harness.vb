@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' Every test shares the program's folder and runDate, so they run one at a time.
+' Every test shares the program's folder and runData, so they run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>

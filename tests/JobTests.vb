@@ -10,12 +10,12 @@ Public Class JobTests
         Assert.Equal("PlaylistCollator 1.8", F.Text)
         Assert.Equal("列表为空，拖拽文件或文件夹到列表中.", F.tSmSG.Text)
         Assert.Contains("<fT>*.mp3;*.wav;*.m4a</fT>", File.ReadAllText(Cfg))
-        Assert.True(runDate.clrR)
+        Assert.True(runData.clrR)
         F.Close()
         File.WriteAllText(Cfg, File.ReadAllText(Cfg).Replace("<clrR>True", "<clrR>False"))
         Start()
-        Assert.False(runDate.clrR)
-        Assert.Equal("*.mp3;*.wav;*.m4a", runDate.fT)
+        Assert.False(runData.clrR)
+        Assert.Equal("*.mp3;*.wav;*.m4a", runData.fT)
     End Sub
 
     <Fact>
@@ -49,7 +49,7 @@ Public Class JobTests
                        New With {.tC = 1, .both = "v1 title", .year = "1999"},
                        New With {.tC = 2, .both = "v2 title", .year = "2001"}}
             F.ListView1.Items.Clear()
-            runDate.tC = c.tC
+            runData.tC = c.tC
             Drop(Music & "/both.mp3", Music & "/v2.mp3", Music & "/none.mp3", Music & "/v1.mp3")
             Dim cells = F.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()).ToArray()
             Assert.Equal({c.both, c.year}, {cells(0)(1), cells(0)(4)})
@@ -63,8 +63,8 @@ Public Class JobTests
         Mp3("keep/x.mp3")
         Mp3("MSSONY/y.mp3")
         Start()
-        runDate.foD = True
-        runDate.fDM = True
+        runData.foD = True
+        runData.fDM = True
         Drop(Music & "/keep", Music & "/MSSONY")
         Assert.Equal({"keep"}, Names())
         Assert.Equal(Music & "/keep", F.ListView1.Items(0).SubItems(8).Text)
@@ -99,7 +99,7 @@ Public Class JobTests
         Run("tbDel_Click")
         Assert.Equal("删除提示", Dialog)
         Assert.Equal({"c.mp3"}, Names())
-        runDate.delR = False
+        runData.delR = False
         F.ListView1.Items(0).Selected = True
         Run("ListView1_KeyDown", New KeyEventArgs(Keys.Delete))
         Assert.Empty(Names())
@@ -153,7 +153,7 @@ Public Class JobTests
         F.SaveFileDialog1.FileName = Music & "/l.plcList"
         Answer()
         Run("sList_Click")
-        runDate.fT = "*.wav"
+        runData.fT = "*.wav"
         Answer(act:=Sub(d)
                         Assert.Equal("打开列表", d.Text)
                         F.OpenFileDialog2.FileName = Music & "/l.plcList"
@@ -162,7 +162,7 @@ Public Class JobTests
         Run("oList_Click")
         Idle()
         Assert.Equal({"b.mp3", "a.mp3"}, Names())
-        Assert.Equal("*.mp3;*.wav;*.m4a", runDate.fT)
+        Assert.Equal("*.mp3;*.wav;*.m4a", runData.fT)
     End Sub
 
     <Fact>
@@ -243,7 +243,7 @@ Public Class JobTests
                            CType(d, Form2).cClrR.Checked = False
                        End Sub)
         Run("tbPro_Click")
-        Assert.True(runDate.clrR)
+        Assert.True(runData.clrR)
     End Sub
 
     <Fact>

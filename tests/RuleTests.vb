@@ -10,9 +10,9 @@ Public Class RuleTests
                        New With {.fM = True, .fFM = True, .kept = {"a.mp3", "c.txt"}},
                        New With {.fM = True, .fFM = False, .kept = {"a.mp3", "b.wav", "c.txt"}}}
             F.ListView1.Items.Clear()
-            runDate.fM = c.fM
-            runDate.fFM = c.fFM
-            runDate.fF = "*.wav"
+            runData.fM = c.fM
+            runData.fFM = c.fFM
+            runData.fF = "*.wav"
             Drop(files)
             Assert.Equal(c.kept, Names())
         Next
