@@ -186,7 +186,6 @@ Public Class Form1
     'mp3标签
     Private Sub mTag(ByVal mp3Path As String, ByVal iX As Short, ByVal mode As Byte)
         On Error GoTo erJ
-        Dim erh As Boolean = False
         ' tC picks the reader. 2 uses taglib-sharp. 1 uses ID3v1 whenever present, ID3v2
         ' otherwise. 0 uses ID3v2 whenever present, ID3v1 otherwise.
         If mode = 2 Then
@@ -239,8 +238,8 @@ Public Class Form1
                 End If
             End If
         End If
-        ' erh is never set, so a successful read always skips the blanks.
-        If erh = False Then GoTo ends
+        ' A successful read skips the blanks.
+        GoTo ends
 ' Reached on any error, and when a file has neither ID3 version. The seven tag columns are left
 ' blank.
 erJ:    '错误处理
@@ -568,7 +567,7 @@ ends:
                     For Each iT In ListView1.Items
                         ' Each entry is num_<index> holding the drive-relative path, e.g. num_0 =
                         ' "Music\a.mp3".
-                        GY.WriteElementString("num_" & CStr(iT.Index), dC(iT.SubItems(8).Text))
+                        GY.WriteElementString("num_" & iT.Index, dC(iT.SubItems(8).Text))
                     Next
                     GY.WriteEndElement()
                     GY.WriteFullEndElement()
