@@ -167,7 +167,7 @@ Public Class Form1
                 Dim fi As New DirectoryInfo(Dir) '文件夹变量
                 x = ListView1.Items.Count   '增添项目
                 ListView1.Items.Add(fi.Name)   '文件添加到表
-                ' Seven blank columns keep the folder path at SubItems(8), the same slot files
+                ' Seven blank columns keep the folder path in the path column (mPath), the slot files
                 ' use.
                 ListView1.Items(x).SubItems.Add("")
                 ListView1.Items(x).SubItems.Add("")
@@ -251,8 +251,8 @@ erJ:    '错误处理
         ListView1.Items(iX).SubItems.Add("")
         ListView1.Items(iX).SubItems.Add("")
 ends:
-        ' The path always goes last, at SubItems(8), after exactly seven tag columns. extCase,
-        ' saveList and mMusic read it from there.
+        ' The path always goes last, in the path column (mPath), after exactly seven tag columns.
+        ' extCase, saveList and mMusic read it from there.
         ListView1.Items(iX).SubItems.Add(mp3Path)
     End Sub
 
@@ -366,7 +366,7 @@ ends:
         ' A path already in the list is rejected. This check runs after the pattern checks, so it
         ' applies in every mode.
         For Each lvI In ListView1.Items '检测重复文件
-            If fileN = lvI.SubItems(8).Text Then
+            If fileN = lvI.SubItems(mPath.Index).Text Then
                 extCase = False
             End If
         Next
@@ -397,18 +397,18 @@ ends:
                     ' The temp name is only the file name. Each item is back in place before the next
                     ' one moves out, so same-named items from different folders never meet in _TEMP.
                     fiT = tempD & ListView1.Items(lifI).Text
-                    File.Move(ListView1.Items(lifI).SubItems(8).Text, fiT)  '移至临时文件夹
+                    File.Move(ListView1.Items(lifI).SubItems(mPath.Index).Text, fiT)  '移至临时文件夹
                     tSmSG.Text = "正在移动第" & lifI & "个项目。"
-                    File.Move(fiT, ListView1.Items(lifI).SubItems(8).Text)  '移回源文件
+                    File.Move(fiT, ListView1.Items(lifI).SubItems(mPath.Index).Text)  '移回源文件
                     tSmSG.Text = "正在还原第" & lifI & "个项目。"
                 Next
             Else
                 For lifI = 0 To ListView1.Items.Count - 1
                     If stopC Then Exit For  '停止
                     fiT = tempD & ListView1.Items(lifI).Text
-                    Directory.Move(ListView1.Items(lifI).SubItems(8).Text, fiT)  '移至临时文件夹
+                    Directory.Move(ListView1.Items(lifI).SubItems(mPath.Index).Text, fiT)  '移至临时文件夹
                     tSmSG.Text = "正在移动第" & lifI & "个项目。"
-                    Directory.Move(fiT, ListView1.Items(lifI).SubItems(8).Text)  '移回源文件
+                    Directory.Move(fiT, ListView1.Items(lifI).SubItems(mPath.Index).Text)  '移回源文件
                     tSmSG.Text = "正在还原第" & lifI & "个项目。"
                 Next
             End If
@@ -567,7 +567,7 @@ ends:
                     For Each iT In ListView1.Items
                         ' Each entry is num_<index> holding the drive-relative path, e.g. num_0 =
                         ' "Music\a.mp3".
-                        GY.WriteElementString("num_" & iT.Index, dC(iT.SubItems(8).Text))
+                        GY.WriteElementString("num_" & iT.Index, dC(iT.SubItems(mPath.Index).Text))
                     Next
                     GY.WriteEndElement()
                     GY.WriteFullEndElement()
