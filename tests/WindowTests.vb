@@ -1,11 +1,9 @@
-Imports PlaylistCollator
-
-''' <summary>One short test a job of shared/JOBS.md, numbered as there.</summary>
-Public Class JobTests
+''' <summary>What a user does in the window, one short test each.</summary>
+Public Class WindowTests
     Inherits Harness
 
     <Fact>
-    Public Sub J01_StartWritesDefaultsAndLaterStartsReadThem()
+    Public Sub StartWritesDefaultsAndLaterStartsReadThem()
         Start()
         Assert.Equal("PlaylistCollator 1.8", F.Text)
         Assert.Equal("列表为空，拖拽文件或文件夹到列表中.", F.tSmSG.Text)
@@ -19,7 +17,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J02_DropAddsFilesRecursivelyOwnFilesFirst()
+    Public Sub DropAddsFilesRecursivelyOwnFilesFirst()
         Dim deep = Mp3("a/sub/deep.mp3")
         Dim top = Mp3("a/top.mp3")
         File.WriteAllText(Music & "/a/notes.txt", "")
@@ -39,7 +37,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J03_TagReaderFollowsTC()
+    Public Sub TagReaderFollowsTC()
         Mp3("both.mp3", "v2 title", "v1 title")
         Mp3("v2.mp3", "only v2")
         Mp3("v1.mp3", v1:="only v1")
@@ -59,7 +57,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J04_FolderModeListsFoldersButSkipsNamedOnes()
+    Public Sub FolderModeListsFoldersButSkipsNamedOnes()
         Mp3("keep/x.mp3")
         Mp3("MSSONY/y.mp3")
         Start()
@@ -79,7 +77,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J05_DragReordersSelectedItems()
+    Public Sub DragReordersSelectedItems()
         For Each n In "abcde" : Mp3(n & ".mp3") : Next
         Start()
         Drop("abcde".Select(Function(n) Music & "/" & n & ".mp3").ToArray())
@@ -90,7 +88,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J06_DeleteAsksThenRemovesSelected()
+    Public Sub DeleteAsksThenRemovesSelected()
         Start()
         Drop(Mp3("a.mp3"), Mp3("b.mp3"), Mp3("c.mp3"))
         F.ListView1.Items(0).Selected = True
@@ -106,7 +104,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J07_ClearAsksFirst()
+    Public Sub ClearAsksFirst()
         Mp3("a.mp3")
         Start()
         Drop(Music)
@@ -121,7 +119,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J08_CtrlASelectsAll()
+    Public Sub CtrlASelectsAll()
         For Each n In "abc" : Mp3(n & ".mp3") : Next
         Start()
         Drop(Music)
@@ -130,7 +128,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J09_SaveWritesDriveRelativeListAndRefusesOtherDrives()
+    Public Sub SaveWritesDriveRelativeListAndRefusesOtherDrives()
         Dim a = Mp3("a.mp3")
         Start()
         Drop(a)
@@ -146,7 +144,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J10_OpenListReplacesTheListInSavedOrder()
+    Public Sub OpenListReplacesTheListInSavedOrder()
         Mp3("a.mp3") : Mp3("b.mp3")
         Start()
         Drop(Music & "/b.mp3", Music & "/a.mp3")
@@ -166,7 +164,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J11_StartReopensTheLastSavedList()
+    Public Sub StartReopensTheLastSavedList()
         Mp3("a.mp3")
         Start()
         Drop(Music & "/a.mp3")
@@ -185,7 +183,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub J12_CollateMovesEachItemOutAndBackInListOrder()
+    Public Sub CollateMovesEachItemOutAndBackInListOrder()
         Dim files = {Mp3("c.mp3"), Mp3("a.mp3"), Mp3("b.mp3")}
         Start()
         Drop(files)
@@ -203,7 +201,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J13_StopEndsARunningCollate()
+    Public Sub StopEndsARunningCollate()
         Start()
         Drop(Enumerable.Range(0, 300).Select(Function(i) Mp3(i & ".mp3")).ToArray())
         Run("tbrCr_Click")
@@ -216,7 +214,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J14_TranscodeIsNotSupportedYet()
+    Public Sub TranscodeIsNotSupportedYet()
         Start()
         Answer()
         Run("tbrCD_Click")
@@ -224,7 +222,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J15_SettingsShowSaveAndLockWhileListHasItems()
+    Public Sub SettingsShowSaveAndLockWhileListHasItems()
         Mp3("a.mp3")
         File.WriteAllText(Music & "/b.wav", "")
         Start()
@@ -247,7 +245,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J16_AboutShowsTheAuthorBox()
+    Public Sub AboutShowsTheAuthorBox()
         Start()
         Answer()
         Run("tbAbout_Click")
@@ -255,7 +253,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J17_ClosingEndsARunningWorker()
+    Public Sub ClosingEndsARunningWorker()
         Start()
         Drop(Enumerable.Range(0, 300).Select(Function(i) Mp3(i & ".mp3")).ToArray())
         Run("tbrCr_Click")
